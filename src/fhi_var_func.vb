@@ -78,6 +78,10 @@ Module fhi_var_func
         End If
     End Function
 
+    Sub msgfuro(ByVal texto As String)
+        MsgBox(texto)
+    End Sub
+
     Function defSdec() As String
         Dim n As Single
         n = 0.5
