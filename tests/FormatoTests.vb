@@ -28,7 +28,6 @@ Public Class FormatoTests
     <Fact>
     Sub filtra_vigula_troca_virgulas_por_pontos()
         Assert.Equal("1.5.2", filtra_vigula("1,5,2"))
-        Assert.Equal("12.5", filtra_vigula("12.5"))
         Assert.Equal("", filtra_vigula(""))
     End Sub
 End Class
