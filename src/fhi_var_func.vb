@@ -22,7 +22,7 @@ Module fhi_var_func
         Dim fstring As Object
 
         fstring = VB6.Format(vlr)
-        L = Len(vlr)
+        L = Len(fstring)
         I = InStr(fstring, ".")
 
         If I > 0 Then
@@ -85,10 +85,10 @@ Module fhi_var_func
     Function defSdec() As String
         Dim n As Single
         n = 0.5
-        Select Case n
-            Case 0.5D
+        Select Case CStr(n)
+            Case "0.5"
                 defSdec = "."
-            Case 0, 5
+            Case "0,5"
                 defSdec = ","
         End Select
     End Function
@@ -137,7 +137,7 @@ Module fhi_var_func
         dmec = Math.Tan(alphaH) * PI / 60 * dxy / 2 ' dmec regula altura do diafragma de passagem
         ' Each outer pass runs one revolution to the right, then one to the left, with dy growing
         ' on every step of both.
-        While dy < Hcomp + fyini
+        While dy < Hcomp + fyini And dmec > 0
             ta = 0
             gpfuro.Clear(Color.White)
 
@@ -198,6 +198,10 @@ Module fhi_var_func
 
             End While
         End While
+        gpfuro.Dispose()
+        gpdiamt.Dispose()
+        brush.Dispose()
+        frct.Dispose()
 
     End Sub
 
@@ -257,6 +261,8 @@ Module fhi_var_func
         Cx = Px - (dh / 2)
         Cy = Py - (dh / 2)
         gpfuro.DrawEllipse(frct, Cx, Cy, dh, dh)
+        gpfuro.Dispose()
+        frct.Dispose()
 
     End Sub
 
@@ -276,6 +282,8 @@ Module fhi_var_func
         ly = Lh + apx
         Call defretg(ctr, Lx, ly)
         gpdiamt.DrawPolygon(frct, retang)
+        gpdiamt.Dispose()
+        frct.Dispose()
     End Sub
 
 

@@ -7,6 +7,7 @@ Public Class FormatoTests
         Assert.Equal("12.5", mc9format("12,5", 3, 3))
         Assert.Equal("100.0", mc9format("100", 3, 3))
         Assert.Equal("1.234", mc9format("1.23456", 3, 3))
+        Assert.Equal("1.234", mc9format(1.23456F, 3, 3))
         Assert.Equal(".", defSdec())
     End Sub
 

@@ -31,4 +31,12 @@ Public Class JanelaTests
             Assert.NotEqual(Color.Blue.ToArgb(), cor(janela.Tdiamt, 200 + PI * dxy / 2, 200))
         End Using
     End Sub
+
+    <Fact>
+    Sub simular_com_angulo_zero_termina()
+        alphaH = 0
+        Dim simulacao As New Threading.Thread(Sub() simula(New PictureBox, New PictureBox, 0)) With {.IsBackground = True}
+        simulacao.Start()
+        Assert.True(simulacao.Join(5000))
+    End Sub
 End Class
