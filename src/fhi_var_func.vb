@@ -98,7 +98,6 @@ Module fhi_var_func
         Dim ctr As Point
         Dim dmec As Single ' distancia minima entre circulos, diafragma executivo
         Dim ta As Single
-        Dim ua As Single
         Dim gpfuro, gpdiamt As Graphics
         Dim agora As Double
         Dim Px, Py As Long
@@ -109,8 +108,6 @@ Module fhi_var_func
         Dim dy, fyini As Single
         dy = 0
         ta = 0
-
-        Dim frct As New Pen(Color.Black, 3)
 
         Dim brush As New SolidBrush(Color.Blue)
 
@@ -201,7 +198,6 @@ Module fhi_var_func
         gpfuro.Dispose()
         gpdiamt.Dispose()
         brush.Dispose()
-        frct.Dispose()
 
     End Sub
 
