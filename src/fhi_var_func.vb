@@ -121,8 +121,6 @@ Module fhi_var_func
         Px = (Tsup.Width / 2)
         Py = (Tsup.Height / 2)
 
-        dmec = (Lh + apx) / 120
-
         ' Top edge of the wall rectangle, which is centred on Py with height Lh + apx; dy runs
         ' from here down to its bottom edge.
         fyini = Py - ((Lh + apx) / 2)
