@@ -16,7 +16,7 @@ Module fhi_var_func
     ''' message is shown and Nothing is returned.
     ''' </summary>
     Function mc9format(ByRef vlr, ByRef dec, ByRef mantss) As String
-        Dim I, Sobj As Object
+        Dim I, Sint As Object
         Dim L As Integer
         Dim Smant As String
         Dim fstring As Object
@@ -26,11 +26,11 @@ Module fhi_var_func
         I = InStr(fstring, ".")
 
         If I > 0 Then
-            Sobj = Left(fstring, I - 1)
+            Sint = Left(fstring, I - 1)
             Smant = Right(fstring, L - I)
 
-            If Len(Sobj) <= dec Then
-                fstring = Sobj
+            If Len(Sint) <= dec Then
+                fstring = Sint
             Else
                 Call msgfuro("LIMITE DA PARTE DECIMAL NÃO CONFERE COM FORMATO")
                 Exit Function
@@ -46,11 +46,11 @@ Module fhi_var_func
             I = InStr(fstring, ",")
 
             If I > 0 Then
-                Sobj = Left(fstring, I - 1)
+                Sint = Left(fstring, I - 1)
                 Smant = Right(fstring, L - I)
 
-                If Len(Sobj) <= dec Then
-                    fstring = Sobj
+                If Len(Sint) <= dec Then
+                    fstring = Sint
                 Else
                     Call msgfuro("LIMITE DA PARTE DECIMAL NÃO CONFERE COM FORMATO")
                     Exit Function
